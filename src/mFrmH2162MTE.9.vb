@@ -13,36 +13,35 @@ Partial Public Class mFrmH2162MTE
     ''' </summary>
     Private Sub subMainU_Update(ByVal dROW As DataRow, ByRef RowM As DataRow)
 
-        With ModH2162MTE_Main
 
             ' When intDeldate is nonzero, everything down to the cancel block is skipped,
             ' including the void deduction from guest counts.
-            If .gItemData.intDeldate = 0 Then
+            If gItemData.intDeldate = 0 Then
 
                 ' intDkubn picks the group. 0 covers sales, tax and guest counts, 1 to 20 are
                 ' tender slots, 28 is points and 101 is per-rate tax. Any other value does nothing
                 ' in this Select but can still match the kind tests that follow it.
-                Select Case .gItemData.intDkubn
+                Select Case gItemData.intDkubn
 
                     Case 0
 
-                        If .gItemData.intKubn = 1 Then
+                        If gItemData.intKubn = 1 Then
                             RowM.Item("URI_TOTAL_URI_KAI") = CDec(RowM.Item("URI_TOTAL_URI_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("URI_TOTAL_URI_KIN") = CDec(RowM.Item("URI_TOTAL_URI_KIN")) + CDec(dROW.Item("DATA3"))
                         End If
-                        If .gItemData.intKubn = 2 Then
+                        If gItemData.intKubn = 2 Then
                             ' For returns the count is subtracted, but DATA3 is added with
                             ' whatever sign it is stored with. A return record with COUNT = 3
                             ' therefore lowers URI_HENPIN_KAI by 3.
                             RowM.Item("URI_HENPIN_KAI") = CDec(RowM.Item("URI_HENPIN_KAI")) - CInt(dROW("COUNT"))
                             RowM.Item("URI_HENPIN_KIN") = CDec(RowM.Item("URI_HENPIN_KIN")) + CDec(dROW.Item("DATA3"))
                         End If
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             ' URI_VAT_KIN grows by the same DATA10 + DATA11 as VAT_T_TAXABLE_TAX
                             ' below, for every kind 1 or 2 record.
                             RowM.Item("URI_VAT_KIN") = CDec(RowM.Item("URI_VAT_KIN")) + (CDec(dROW.Item("DATA10")) + CDec(dROW.Item("DATA11")))
                         End If
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             ' Tax is DATA10 + DATA11, and DATA9 is kept out of the taxable
                             ' columns. Example: DATA3 = 1300, DATA10 = 80, DATA11 = 20, DATA9 =
                             ' 200 adds 1000 to taxable URI (1300 − 100 − 200), 100 to taxable TAX
@@ -58,7 +57,7 @@ Partial Public Class mFrmH2162MTE
                             RowM.Item("VAT_N_TAXABLE_TAX") = CDec(RowM.Item("VAT_N_TAXABLE_TAX")) + 0
                             RowM.Item("VAT_N_TAXABLE_URIS") = CDec(RowM.Item("VAT_N_TAXABLE_URIS")) + CDec(dROW.Item("DATA9"))
                         End If
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             ' PDC_URI removes the tax but keeps DATA9. With the figures above it
                             ' gets 1200, which is 200 more than the taxable URI.
                             RowM.Item("PDC_URI") = CDec(RowM.Item("PDC_URI")) + (CDec(dROW.Item("DATA3")) - CDec(dROW.Item("DATA10")) - CDec(dROW.Item("DATA11")))
@@ -67,12 +66,12 @@ Partial Public Class mFrmH2162MTE
                             ' Only intKyaku 0 and 1 have split columns. A record with any other
                             ' value reaches only PDC_URI, PDC_KOSU and PDC_KYAKU, so PDC_URI0 +
                             ' PDC_URI1 equals PDC_URI only while intKyaku stays within 0 and 1.
-                            If .gItemData.intKyaku = 0 Then
+                            If gItemData.intKyaku = 0 Then
                                 RowM.Item("PDC_URI0") = CDec(RowM.Item("PDC_URI0")) + (CDec(dROW.Item("DATA3")) - CDec(dROW.Item("DATA10")) - CDec(dROW.Item("DATA11")))
                                 RowM.Item("PDC_KOSU0") = CDec(RowM.Item("PDC_KOSU0")) + CDec(dROW.Item("DATA2"))
                                 RowM.Item("PDC_KYAKU0") = CDec(RowM.Item("PDC_KYAKU0")) + CDec(dROW.Item("DATA1"))
                             End If
-                            If .gItemData.intKyaku = 1 Then
+                            If gItemData.intKyaku = 1 Then
                                 RowM.Item("PDC_URI1") = CDec(RowM.Item("PDC_URI1")) + (CDec(dROW.Item("DATA3")) - CDec(dROW.Item("DATA10")) - CDec(dROW.Item("DATA11")))
                                 RowM.Item("PDC_KOSU1") = CDec(RowM.Item("PDC_KOSU1")) + CDec(dROW.Item("DATA2"))
                                 RowM.Item("PDC_KYAKU1") = CDec(RowM.Item("PDC_KYAKU1")) + CDec(dROW.Item("DATA1"))
@@ -82,15 +81,15 @@ Partial Public Class mFrmH2162MTE
                         ' intDkubn = 0 case, unlike the CANCEL and VOID totals further down. Kinds
                         ' 93 and 94 never add to PDC_KYAKU above, so each such record takes twice
                         ' its DATA1 off the total. For example, DATA1 = 1 lowers PDC_KYAKU by 2.
-                        If .gintDenpVoid = 1 Then
-                            If (.gItemData.intKubn = 93) Or (.gItemData.intKubn = 94) Then
+                        If gintDenpVoid = 1 Then
+                            If (gItemData.intKubn = 93) Or (gItemData.intKubn = 94) Then
                                 ' The split columns get the same deduction, but only when intKyaku
                                 ' is 0 or 1, matching the split above.
                                 RowM.Item("PDC_KYAKU") = CDec(RowM.Item("PDC_KYAKU")) - CDec(dROW.Item("DATA1")) * 2
-                                If .gItemData.intKyaku = 0 Then
+                                If gItemData.intKyaku = 0 Then
                                     RowM.Item("PDC_KYAKU0") = CDec(RowM.Item("PDC_KYAKU0")) - CDec(dROW.Item("DATA1")) * 2
                                 End If
-                                If .gItemData.intKyaku = 1 Then
+                                If gItemData.intKyaku = 1 Then
                                     RowM.Item("PDC_KYAKU1") = CDec(RowM.Item("PDC_KYAKU1")) - CDec(dROW.Item("DATA1")) * 2
                                 End If
                             End If
@@ -99,7 +98,7 @@ Partial Public Class mFrmH2162MTE
 
                         ' Tender cases 1 to 20 share one layout and differ only in the slot
                         ' number. A kind other than 1 or 2 leaves the tender columns unchanged.
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_1_KAI") = CDec(RowM.Item("TEN_1_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_1_KIN") = CDec(RowM.Item("TEN_1_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_1_TURI") = CDec(RowM.Item("TEN_1_TURI")) + CDec(dROW.Item("DATA2"))
@@ -121,7 +120,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 2
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_2_KAI") = CDec(RowM.Item("TEN_2_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_2_KIN") = CDec(RowM.Item("TEN_2_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_2_TURI") = CDec(RowM.Item("TEN_2_TURI")) + CDec(dROW.Item("DATA2"))
@@ -132,7 +131,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 3
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_3_KAI") = CDec(RowM.Item("TEN_3_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_3_KIN") = CDec(RowM.Item("TEN_3_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_3_TURI") = CDec(RowM.Item("TEN_3_TURI")) + CDec(dROW.Item("DATA2"))
@@ -143,7 +142,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 4
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_4_KAI") = CDec(RowM.Item("TEN_4_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_4_KIN") = CDec(RowM.Item("TEN_4_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_4_TURI") = CDec(RowM.Item("TEN_4_TURI")) + CDec(dROW.Item("DATA2"))
@@ -154,7 +153,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 5
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_5_KAI") = CDec(RowM.Item("TEN_5_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_5_KIN") = CDec(RowM.Item("TEN_5_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_5_TURI") = CDec(RowM.Item("TEN_5_TURI")) + CDec(dROW.Item("DATA2"))
@@ -165,7 +164,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 6
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_6_KAI") = CDec(RowM.Item("TEN_6_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_6_KIN") = CDec(RowM.Item("TEN_6_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_6_TURI") = CDec(RowM.Item("TEN_6_TURI")) + CDec(dROW.Item("DATA2"))
@@ -176,7 +175,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 7
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_7_KAI") = CDec(RowM.Item("TEN_7_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_7_KIN") = CDec(RowM.Item("TEN_7_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_7_TURI") = CDec(RowM.Item("TEN_7_TURI")) + CDec(dROW.Item("DATA2"))
@@ -187,7 +186,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 8
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_8_KAI") = CDec(RowM.Item("TEN_8_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_8_KIN") = CDec(RowM.Item("TEN_8_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_8_TURI") = CDec(RowM.Item("TEN_8_TURI")) + CDec(dROW.Item("DATA2"))
@@ -198,7 +197,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 9
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_9_KAI") = CDec(RowM.Item("TEN_9_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_9_KIN") = CDec(RowM.Item("TEN_9_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_9_TURI") = CDec(RowM.Item("TEN_9_TURI")) + CDec(dROW.Item("DATA2"))
@@ -209,7 +208,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 10
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_10_KAI") = CDec(RowM.Item("TEN_10_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_10_KIN") = CDec(RowM.Item("TEN_10_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_10_TURI") = CDec(RowM.Item("TEN_10_TURI")) + CDec(dROW.Item("DATA2"))
@@ -220,7 +219,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 11
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_11_KAI") = CDec(RowM.Item("TEN_11_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_11_KIN") = CDec(RowM.Item("TEN_11_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_11_TURI") = CDec(RowM.Item("TEN_11_TURI")) + CDec(dROW.Item("DATA2"))
@@ -231,7 +230,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 12
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_12_KAI") = CDec(RowM.Item("TEN_12_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_12_KIN") = CDec(RowM.Item("TEN_12_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_12_TURI") = CDec(RowM.Item("TEN_12_TURI")) + CDec(dROW.Item("DATA2"))
@@ -242,7 +241,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 13
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_13_KAI") = CDec(RowM.Item("TEN_13_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_13_KIN") = CDec(RowM.Item("TEN_13_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_13_TURI") = CDec(RowM.Item("TEN_13_TURI")) + CDec(dROW.Item("DATA2"))
@@ -253,7 +252,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 14
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_14_KAI") = CDec(RowM.Item("TEN_14_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_14_KIN") = CDec(RowM.Item("TEN_14_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_14_TURI") = CDec(RowM.Item("TEN_14_TURI")) + CDec(dROW.Item("DATA2"))
@@ -264,7 +263,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 15
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_15_KAI") = CDec(RowM.Item("TEN_15_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_15_KIN") = CDec(RowM.Item("TEN_15_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_15_TURI") = CDec(RowM.Item("TEN_15_TURI")) + CDec(dROW.Item("DATA2"))
@@ -275,7 +274,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 16
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_16_KAI") = CDec(RowM.Item("TEN_16_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_16_KIN") = CDec(RowM.Item("TEN_16_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_16_TURI") = CDec(RowM.Item("TEN_16_TURI")) + CDec(dROW.Item("DATA2"))
@@ -286,7 +285,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 17
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_17_KAI") = CDec(RowM.Item("TEN_17_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_17_KIN") = CDec(RowM.Item("TEN_17_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_17_TURI") = CDec(RowM.Item("TEN_17_TURI")) + CDec(dROW.Item("DATA2"))
@@ -297,7 +296,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 18
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_18_KAI") = CDec(RowM.Item("TEN_18_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_18_KIN") = CDec(RowM.Item("TEN_18_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_18_TURI") = CDec(RowM.Item("TEN_18_TURI")) + CDec(dROW.Item("DATA2"))
@@ -308,7 +307,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 19
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_19_KAI") = CDec(RowM.Item("TEN_19_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_19_KIN") = CDec(RowM.Item("TEN_19_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_19_TURI") = CDec(RowM.Item("TEN_19_TURI")) + CDec(dROW.Item("DATA2"))
@@ -319,7 +318,7 @@ Partial Public Class mFrmH2162MTE
                         End If
                     Case 20
 
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Then
                             RowM.Item("TEN_20_KAI") = CDec(RowM.Item("TEN_20_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("TEN_20_KIN") = CDec(RowM.Item("TEN_20_KIN")) + CDec(dROW.Item("DATA1"))
                             RowM.Item("TEN_20_TURI") = CDec(RowM.Item("TEN_20_TURI")) + CDec(dROW.Item("DATA2"))
@@ -333,10 +332,10 @@ Partial Public Class mFrmH2162MTE
                         ' Unlike the tender cases, this one also accepts kind 28, and the intRegno
                         ' test inside applies to all three kinds. DATA4 feeds both PNT_RETURN and
                         ' PNK_ADD, so one record raises both by the same amount.
-                        If (.gItemData.intKubn = 1) Or (.gItemData.intKubn = 2) Or (.gItemData.intKubn = 28) Then
+                        If (gItemData.intKubn = 1) Or (gItemData.intKubn = 2) Or (gItemData.intKubn = 28) Then
 
                             '顧客No<>8888の読込PTを有効と判断し、ポイントデータを抽出
-                            If .gItemData.intRegno <> 8888 Then
+                            If gItemData.intRegno <> 8888 Then
                                 'ポイント返還
                                 RowM.Item("PNT_RETURN") = CDec(RowM.Item("PNT_RETURN")) + CDec(dROW("DATA4"))
                                 '加算ポイント
@@ -403,9 +402,9 @@ Partial Public Class mFrmH2162MTE
                 ' This runs after the Select above. A kind 23 record with intDkubn 1 to 10 also
                 ' enters that Select's case, but those cases act only on kinds 1 and 2, so nothing
                 ' is counted twice. intDkubn values outside 0 to 10 are dropped here.
-                If .gItemData.intKubn = 23 Then
+                If gItemData.intKubn = 23 Then
 
-                    Select Case .gItemData.intDkubn
+                    Select Case gItemData.intDkubn
 
                         Case 1
                             RowM.Item("NYK_1_KAI") = CDec(RowM.Item("NYK_1_KAI")) + CInt(dROW("COUNT"))
@@ -447,9 +446,9 @@ Partial Public Class mFrmH2162MTE
 
                 ' This has the same layout as the kind 23 block, writing to the SYK columns, and
                 ' intDkubn 0 again maps to slot 11.
-                If .gItemData.intKubn = 24 Then
+                If gItemData.intKubn = 24 Then
 
-                    Select Case .gItemData.intDkubn
+                    Select Case gItemData.intDkubn
 
                         Case 1
                             RowM.Item("SYK_1_KAI") = CDec(RowM.Item("SYK_1_KAI")) + CInt(dROW("COUNT"))
@@ -490,7 +489,7 @@ Partial Public Class mFrmH2162MTE
 
                 ' intDkubn 25 matches no case of the first Select, so these four columns are the
                 ' only ones this record changes.
-                If (.gItemData.intKubn = 25) And (.gItemData.intDkubn = 25) Then
+                If (gItemData.intKubn = 25) And (gItemData.intDkubn = 25) Then
 
                     RowM.Item("ZAI_S_KAI") = CDec(RowM.Item("ZAI_S_KAI")) + CInt(dROW("COUNT"))
                     RowM.Item("ZAI_J_KIN") = CDec(RowM.Item("ZAI_J_KIN")) + CDec(dROW.Item("DATA1"))
@@ -501,16 +500,16 @@ Partial Public Class mFrmH2162MTE
 
                 ' A kind 27 record also enters Case 0 above, but no branch there tests for 27, so
                 ' only ZAI_291_KIN changes.
-                If (.gItemData.intKubn = 27) And (.gItemData.intDkubn = 0) Then
+                If (gItemData.intKubn = 27) And (gItemData.intDkubn = 0) Then
                     RowM.Item("ZAI_291_KIN") = CDec(RowM.Item("ZAI_291_KIN")) + CDec(dROW.Item("DATA3"))
                 End If
 
                 '定点売上,定点売上(値引含)
-                If (.gItemData.intKubn = 30) And (.gItemData.intDkubn = 31) Then
+                If (gItemData.intKubn = 30) And (gItemData.intDkubn = 31) Then
                     RowM.Item("ZAI_30_KIN") = CDec(RowM.Item("ZAI_30_KIN")) + CDec(dROW.Item("DATA1"))
                 End If
                 '本当の合計金額が必要(支出)
-                If (.gItemData.intKubn = 30) And (.gItemData.intDkubn <> 31) Then
+                If (gItemData.intKubn = 30) And (gItemData.intDkubn <> 31) Then
                     ' Both kind 30 branches add into the same ZAI_30_KIN column: DATA1 when
                     ' intDkubn is 31, and DATA4 for every other intDkubn. If intDkubn is 101, the
                     ' per-rate tax case above also runs for the same record, because that case has
@@ -520,11 +519,11 @@ Partial Public Class mFrmH2162MTE
             End If
 
             '各種キャンセル（End金含む）
-            If .gintIni取消中止 = 1 Then
+            If gintIni取消中止 = 1 Then
                 ' This block is outside the intDeldate test, so records with a nonzero intDeldate
                 ' are still counted here. Its only gates are gintIni取消中止 and intDkubn = 0.
-                If .gItemData.intDkubn = 0 Then
-                    Select Case .gItemData.intKubn
+                If gItemData.intDkubn = 0 Then
+                    Select Case gItemData.intKubn
                         Case 91
                             RowM.Item("CANCEL1_KAI") = CDec(RowM.Item("CANCEL1_KAI")) + CInt(dROW("COUNT"))
                             RowM.Item("CANCEL1_KIN") = CDec(RowM.Item("CANCEL1_KIN")) + CDec(dROW.Item("DATA3"))
@@ -544,7 +543,6 @@ Partial Public Class mFrmH2162MTE
                 End If
             End If
 
-        End With
 
     End Sub
 
