@@ -1,0 +1,105 @@
+Imports Xunit
+Imports H2162MTE
+
+''' <summary>J2 F5 表示, J3 F6 即印字, J4 F7 ＰＤＦ, J5 F8 ＣＳＶ — from the screen's inputs to the output.</summary>
+Public Class ReportTests
+    Public Sub New()
+        SeedData()
+    End Sub
+
+    <Fact>
+    Public Sub F5SumsRegistersStoresAndAllStoresIntoOnePagePerRow()
+        Run(Sub(frm)
+                SetDaily(frm)
+                Dim intPages As Integer = PressKey(frm, 5)
+                ' (1,1) (1,2) (1,9999) (2,1) (2,3) (2,9999) (99999,9999)
+                Assert.Equal(7, gdtbMain.Rows.Count)
+                Assert.Equal(7, intPages)
+                Assert.Equal({2D, 3300D}, {CDec(Row(1, 1)("URI_TOTAL_URI_KAI")), CDec(Row(1, 1)("URI_TOTAL_URI_KIN"))})
+                Assert.Equal(3850D, CDec(Row(1, 9999)("URI_TOTAL_URI_KIN")))
+                Assert.Equal({5D, 8150D, 650D}, {CDec(Row(99999, 9999)("URI_TOTAL_URI_KAI")), CDec(Row(99999, 9999)("URI_TOTAL_URI_KIN")), CDec(Row(99999, 9999)("URI_VAT_KIN"))})
+                Assert.Equal(4400D, CDec(Row(99999, 9999)("TEN_1_KIN")))
+                ' the monthly period takes the older sale of 2026/12/14 as well; only store totals asked for
+                frm.rbn2_3.Checked = True
+                frm.chk1_1.Checked = False
+                frm.chk1_3.Checked = False
+                PressKey(frm, 5)
+                Assert.Equal(2, gdtbMain.Rows.Count)
+                Assert.Equal(3850D + 9999D, CDec(Row(1, 9999)("URI_TOTAL_URI_KIN")))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F5WithoutCheckBoxOrWithABadRangeShowsMessage17()
+        Run(Sub(frm)
+                SetDaily(frm)
+                frm.chk1_1.Checked = False
+                frm.chk1_2.Checked = False
+                frm.chk1_3.Checked = False
+                gdtbMain.Clear()
+                Assert.Equal(-1, PressKey(frm, 5))
+                Assert.Equal("入力内容に誤りがあります。範囲と集計区分を確認してください。", frm.CntFP.mcntFPstrMsg)
+                frm.chk1_1.Checked = True
+                frm.txt店舗From.Text = "9"
+                frm.txt店舗To.Text = "1"
+                frm.CntFP.mcntFPstrMsg = ""
+                Assert.Equal(-1, PressKey(frm, 5))
+                Assert.StartsWith("入力内容に誤り", frm.CntFP.mcntFPstrMsg)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F6PrintsOnePagePerRowToThePrinterSpool()
+        Dim strDir As String = GrapeCity.ActiveReports.Document.SectionDocument.SpoolFolder("PRN-T")
+        If IO.Directory.Exists(strDir) Then IO.Directory.Delete(strDir, True)
+        Run(Sub(frm)
+                SetDaily(frm)
+                gstrPrinterNm = "PRN-T"
+                PressKey(frm, 6)
+                Assert.Equal("印刷が終了しました。", frm.CntFP.mcntFPstrMsg)
+            End Sub)
+        Assert.Equal(7, IO.Directory.GetFiles(strDir, "*.png").Length)
+    End Sub
+
+    <Fact>
+    Public Sub PdfIsWrittenWithOnePagePerRow()
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h2162mte_test.pdf")
+        IO.File.Delete(strFile)
+        Run(Sub(frm)
+                SetDaily(frm)
+                Invoke(MainForm(), "subプリント実行処理")
+                gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
+                gobjCommDB.psbCSV_Write_Select(strFile.Replace(".pdf", ""))
+                Assert.Equal(0, gobjCommDB.mintCSV_Write_Status)
+                gintPrintType = 3
+                Call New mFrmRptPrint().ShowDialog()
+                Assert.Equal(strFile.Replace(".pdf", ".PDF"), gobjCommDB.mstrCSV_Write_File_Name)
+            End Sub)
+        Dim pdf = PdfSharp.Pdf.IO.PdfReader.Open(strFile.Replace(".pdf", ".PDF"), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+        Assert.Equal(7, pdf.PageCount)
+    End Sub
+
+    <Fact>
+    Public Sub CsvHasTitleColumnsAndOneLinePerRow()
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h2162mte_test.csv")
+        Run(Sub(frm)
+                SetDaily(frm)
+                Dim main As mFrmH2162MTE = MainForm()
+                Invoke(main, "subプリント実行処理")
+                gintRbnFlag2 = 1
+                gobjCommDB.mstrCSV_Write_Filter_Chk = ".csv"
+                gobjCommDB.psbCSV_Write_Select(strFile)
+                Assert.True(CBool(Invoke(main, "fncCSV_Write_Head")))
+                Assert.True(CBool(Invoke(main, "fncCSV_Write_Item")))
+            End Sub)
+        Dim lines As String() = IO.File.ReadAllLines(strFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        Assert.Equal("会計売上詳細表Ｃ(日次)(H2162MTE)", lines(0))
+        Assert.StartsWith("店舗,店舗名称,ﾚｼﾞ番号,ﾚｼﾞ名称,純売上＿総売上＿回数,純売上＿総売上＿金額,", lines(2))
+        Dim rows = lines.Skip(3).Select(Function(l) l.Split(","c)).ToList()
+        Assert.Equal(7, rows.Count)
+        Assert.Equal({"1", "本店", "1", "本店レジ1", "2", "3300"}, rows(0).Take(6))
+        Assert.Equal({"1", "本店", "9999", "店舗合計", "3", "3850"}, rows(2).Take(6))
+        Assert.Equal({"2", "駅前店", "3", "未登録"}, rows(4).Take(4))
+        Assert.Equal({"", "店舗合計", "9999", "全店合計", "5", "8150"}, rows(6).Take(6))
+    End Sub
+End Class

@@ -1,0 +1,72 @@
+Imports Xunit
+Imports H2162MTE
+
+''' <summary>J1 start, J6 設定, J7 担当者, J8 中止, J9 終了 — run from the program's own Main.</summary>
+Public Class StartTests
+    <Fact>
+    Public Sub StartWritesTheDefinitionAndReadsItBack()
+        IO.File.Delete(DefFile)
+        Run(Sub(frm)
+                Assert.Equal("会計売上詳細表Ｃ", frm.CntHP.mcntHP_NAME(0))
+                Assert.Equal("H2162MTE", frm.CntHP.mcntHP_NAME(1))
+                Assert.True(frm.rbn2_1.Checked)
+                Assert.True(frm.txt店舗From.Visible AndAlso frm.txtレジTo.Visible AndAlso Not frm.txt日付To.Visible)
+            End Sub)
+        Assert.True(IO.File.Exists(DefFile))
+        ' a definition without a default period: the start's argument picks it (none that is a number: 期間指定)
+        Dim sjis = System.Text.Encoding.GetEncoding("Shift_JIS")
+        IO.File.WriteAllText(DefFile, IO.File.ReadAllText(DefFile, sjis).Replace(",2,060,040,日 次", ",1,060,040,日 次").Replace("<Xmlプリンター />", "<Xmlプリンター>PRN-A</Xmlプリンター>"), sjis)
+        Try
+            Run(Sub(frm)
+                    Assert.True(frm.rbn2_6.Checked)
+                    Assert.Equal("PRN-A", frm.CntHP.mcntHP_NAME(11))
+                    frm.gudtラジオボックス項目Data(2).mblnchkNm6_Chk = False
+                    gudtCommandData(1).mstrConnand = "3"
+                    Invoke(MainForm(), "subCommand_処理")
+                    Assert.True(frm.gudtラジオボックス項目Data(2).mblnchkNm3_Chk)
+                End Sub)
+        Finally
+            IO.File.Delete(DefFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StaffChangeIsSavedOnExitAndShownOnTheNextStart()
+        Dim strSaved As String = Nothing
+        Run(Sub(frm)
+                Assert.False(frm.fnc担当者_Set("4a"))
+                Assert.True(frm.fnc担当者_Set("42"))
+                Assert.Equal("00042", frm.CntHP.mcntHP_NAME(8))
+                AddHandler MainForm().FormClosed, Sub() strSaved = IO.File.ReadAllText(IniFile)
+                frm.subFkey_Press(1)
+            End Sub)
+        Assert.Contains("<Xml担当者>00042</Xml担当者>", strSaved)
+    End Sub
+
+    <Fact>
+    Public Sub F3RestoresTheInputs()
+        Run(Sub(frm)
+                frm.txt店舗From.Text = "5"
+                frm.txtレジTo.Text = "x"
+                frm.chk1_2.Checked = False
+                frm.rbn2_3.Checked = True
+                Assert.True(frm.fncChk_Range() = False AndAlso frm.mblnERR_On)
+                frm.subFkey_Press(3)
+                Assert.Equal({"0", "9999"}, {frm.txt店舗From.Text, frm.txtレジTo.Text})
+                Assert.True(frm.chk1_2.Checked AndAlso frm.rbn2_1.Checked AndAlso Not frm.mblnERR_On)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrinterSettingIsReadByTheNextStart()
+        Try
+            Run(Sub(frm) Call New FrmH2162MTE_設定().fncPrinter_Save("PRN-B"))
+            Run(Sub(frm)
+                    Assert.Equal("PRN-B", gstrPrinterNm)
+                    Assert.Equal("PRN-B", frm.CntHP.mcntHP_NAME(11))
+                End Sub)
+        Finally
+            IO.File.Delete(DefFile)
+        End Try
+    End Sub
+End Class
