@@ -185,9 +185,7 @@ Partial Public Class RptH2162MTE_Out
             ctl = If(mFree.Count > 0, mFree.Dequeue(), New TextBox With {.Name = "txt" & strParts(0)})
             strField = strParts(0)
         End If
-        If strField <> "" Then
-            If TypeOf ctl Is TextBox Then CType(ctl, TextBox).DataField = strField Else CType(ctl, Label).DataField = strField
-        End If
+        If strField <> "" Then ctl.DataField = strField
         ctl.Left = x : ctl.Top = y : ctl.Width = w : ctl.Height = h
         ctl.Alignment = align
         ctl.Visible = Not blnHide

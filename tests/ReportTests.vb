@@ -86,7 +86,6 @@ Public Class ReportTests
                 SetDaily(frm)
                 Dim main As mFrmH2162MTE = MainForm()
                 Invoke(main, "subプリント実行処理")
-                gintRbnFlag2 = 1
                 gobjCommDB.mstrCSV_Write_Filter_Chk = ".csv"
                 gobjCommDB.psbCSV_Write_Select(strFile)
                 Assert.True(CBool(Invoke(main, "fncCSV_Write_Head")))

@@ -78,6 +78,7 @@ Friend Module TestProgram
     Friend Sub SetDaily(ByVal frm As Frmプリント範囲.mFrmプリント範囲)
         frm.txt日付From.Text = "2026/12/15"
         frm.rbn2_1.Checked = True
+        gintRbnFlag2 = 1
         frm.chk1_1.Checked = True
         frm.chk1_2.Checked = True
         frm.chk1_3.Checked = True

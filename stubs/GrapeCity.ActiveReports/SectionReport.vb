@@ -92,7 +92,7 @@ Public Class SectionReport
     Private Sub subBind()
         For Each sec As Section In Sections
             For Each ctl As ARControl In sec.Controls
-                Dim fld As String = ctl.BoundField
+                Dim fld As String = ctl.DataField
                 If fld <> "" AndAlso Fields.Contains(fld) Then
                     ctl.Text = If(Fields(fld).Value Is Nothing, "", Fields(fld).Value.ToString())
                 End If

@@ -76,6 +76,8 @@ Namespace SectionReportModel
         Public Property Text As String = ""
         Public Property Font As New Font(mFamily, 7.5F)
         Public Property Alignment As TextAlignment = TextAlignment.Left
+        ''' <summary>The field whose value the control shows (Label and TextBox).</summary>
+        Public Property DataField As String = ""
 
         Private Shared Function fncFamily() As String
             For Each strName As String In New String() {"Noto Sans CJK JP", "Noto Sans JP", "IPAGothic"}
@@ -88,12 +90,6 @@ Namespace SectionReportModel
             Next
             Return FontFamily.GenericSansSerif.Name
         End Function
-
-        Friend Overridable ReadOnly Property BoundField As String
-            Get
-                Return ""
-            End Get
-        End Property
 
         Friend Overridable Sub Draw(ByVal g As Graphics, ByVal x As Single, ByVal y As Single)
             If Text = "" Then Return
@@ -109,24 +105,12 @@ Namespace SectionReportModel
 
     Public Class Label
         Inherits ARControl
-        Public Property DataField As String = ""
-        Friend Overrides ReadOnly Property BoundField As String
-            Get
-                Return DataField
-            End Get
-        End Property
     End Class
 
     Public Class TextBox
         Inherits ARControl
-        Public Property DataField As String = ""
         Public Property SummaryType As SummaryType = SummaryType.None
         Public Property SummaryRunning As SummaryRunning = SummaryRunning.None
-        Friend Overrides ReadOnly Property BoundField As String
-            Get
-                Return DataField
-            End Get
-        End Property
     End Class
 
     Public Class Line
