@@ -5,8 +5,8 @@ Public Class FrmH2162MTE_設定
     Inherits Form
 
     Private ReadOnly cmbPrinter As New ComboBox With {.Left = 20, .Top = 40, .Width = 340}
-    Private ReadOnly btnOK As New Button With {.Text = "OK", .Left = 180, .Top = 84, .DialogResult = DialogResult.OK}
-    Private ReadOnly btnCancel As New Button With {.Text = "キャンセル", .Left = 270, .Top = 84, .DialogResult = DialogResult.Cancel}
+    Private ReadOnly btnOK As New Button With {.Text = "OK", .Left = 180, .Top = 84, .Height = 30, .DialogResult = DialogResult.OK}
+    Private ReadOnly btnCancel As New Button With {.Text = "キャンセル", .Left = 270, .Top = 84, .Height = 30, .DialogResult = DialogResult.Cancel}
 
     Public Sub New()
         Me.Text = "設定"

@@ -2,12 +2,12 @@ Partial Public Class mFrmH2162MTE
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Mono ignores Close on a disabled form, so this form (which holds no controls) is enabled when it is
-    ''' shown; its Shown handler then opens the print-range screen and closes it as on Windows.
+    ''' Mono ignores Close on a disabled form, so this form (which holds no controls) is enabled before its Load;
+    ''' its Shown handler then opens the print-range screen and closes it as on Windows.
     ''' </summary>
-    Protected Overrides Sub OnShown(ByVal e As EventArgs)
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         Me.Enabled = True
-        MyBase.OnShown(e)
+        MyBase.OnLoad(e)
     End Sub
 
     ''' <summary>

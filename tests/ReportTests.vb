@@ -81,6 +81,43 @@ Public Class ReportTests
 
     <Fact>
     Public Sub CsvHasTitleColumnsAndOneLinePerRow()
+        Dim lines As String() = WriteCsv()
+        Assert.Equal("会計売上詳細表Ｃ(日次)(H2162MTE)", lines(0))
+        Assert.StartsWith("店舗,店舗名称,ﾚｼﾞ番号,ﾚｼﾞ名称,純売上＿総売上＿回数,純売上＿総売上＿金額,", lines(2))
+        Dim rows = lines.Skip(3).Select(Function(l) l.Split(","c)).ToList()
+        Assert.Equal(7, rows.Count)
+        Assert.Equal({"1", "本店", "1", "本店レジ1", "2", "3300"}, rows(0).Take(6))
+        Assert.Equal({"1", "本店", "9999", "店舗合計", "3", "3850"}, rows(2).Take(6))
+        Assert.Equal({"2", "駅前店", "3", "未登録"}, rows(4).Take(4))
+        Assert.Equal({"", "店舗合計", "9999", "全店合計", "5", "8150"}, rows(6).Take(6))
+    End Sub
+
+    <Fact>
+    Public Sub CsvOptionalColumnsFollowTheirFlagsInTitleAndRows()
+        ' 取消中止, 売掛入金, 免税, both point flags (SNAME 999) and two tax rates (SYSTM), each with a journal entry
+        Sql("INSERT INTO SNAME (KAISYA,MAIN,SUB,VALUE1) VALUES (1,999,47,1),(1,999,232,1),(1,999,319,1),(1,999,5,1),(1,999,6,1)",
+            "UPDATE SYSTM SET MULTI_TAX = 1",
+            "INSERT INTO KMF_POINT_HIST (KAISYA,S_DATE,KUBN,POINT_LOSE) VALUES (1,20261215,1,30)",
+            "INSERT INTO URTZT (KAISYA,S_DATE,TENPO,REGNO,DENP,KUBN,DKUBN,DATA1,DATA2,DATA3,DATA5,DATA9) VALUES " &
+            "(1,20261215,1,1,8,91,0,1,0,700,0,0),(1,20261215,1,1,1,1,82,1,0,1100,0,100),(1,20261215,1,2,3,1,101,0,2,500,50,0)")
+        Dim lines As String()
+        Try
+            lines = WriteCsv()
+        Finally
+            Sql("UPDATE SYSTM SET MULTI_TAX = 0")
+        End Try
+        Dim titles As String() = lines(2).Split(","c)
+        Dim rows = lines.Skip(3).Select(Function(l) l.Split(","c)).ToList()
+        Assert.All(rows, Sub(r) Assert.Equal(titles.Length, r.Length))
+        Dim cell = Function(intRow As Integer, strTitle As String) rows(intRow)(Array.IndexOf(titles, strTitle))
+        Assert.Equal("700", cell(0, "中止(売上)_金額"))
+        Assert.Equal({"1", "1100"}, {cell(0, "免税取引回数"), cell(0, "免税金額")})
+        Assert.Equal({"50", "500", "550", "0"}, {cell(1, "消費税額２"), cell(1, "税抜金額２"), cell(1, "税込金額２"), cell(1, "消費税額１")})
+        Assert.Equal("30", cell(6, "ポイント_失効ポイント"))
+    End Sub
+
+    ''' <summary>Sums the seeded day and writes the CSV through the program's head and item methods.</summary>
+    Private Function WriteCsv() As String()
         Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "h2162mte_test.csv")
         Run(Sub(frm)
                 SetDaily(frm)
@@ -91,14 +128,6 @@ Public Class ReportTests
                 Assert.True(CBool(Invoke(main, "fncCSV_Write_Head")))
                 Assert.True(CBool(Invoke(main, "fncCSV_Write_Item")))
             End Sub)
-        Dim lines As String() = IO.File.ReadAllLines(strFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
-        Assert.Equal("会計売上詳細表Ｃ(日次)(H2162MTE)", lines(0))
-        Assert.StartsWith("店舗,店舗名称,ﾚｼﾞ番号,ﾚｼﾞ名称,純売上＿総売上＿回数,純売上＿総売上＿金額,", lines(2))
-        Dim rows = lines.Skip(3).Select(Function(l) l.Split(","c)).ToList()
-        Assert.Equal(7, rows.Count)
-        Assert.Equal({"1", "本店", "1", "本店レジ1", "2", "3300"}, rows(0).Take(6))
-        Assert.Equal({"1", "本店", "9999", "店舗合計", "3", "3850"}, rows(2).Take(6))
-        Assert.Equal({"2", "駅前店", "3", "未登録"}, rows(4).Take(4))
-        Assert.Equal({"", "店舗合計", "9999", "全店合計", "5", "8150"}, rows(6).Take(6))
-    End Sub
+        Return IO.File.ReadAllLines(strFile, System.Text.Encoding.GetEncoding("Shift_JIS"))
+    End Function
 End Class

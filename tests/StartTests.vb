@@ -58,9 +58,13 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub PrinterSettingIsReadByTheNextStart()
+    Public Sub PrinterChosenInTheSettingDialogIsReadByTheNextStart()
         Try
-            Run(Sub(frm) Call New FrmH2162MTE_設定().fncPrinter_Save("PRN-B"))
+            Run(Sub(frm)
+                    ChoosePrinter(frm, "PRN-C", DialogResult.Cancel)
+                    Assert.True(String.IsNullOrEmpty(gstrPrinterNm))
+                    ChoosePrinter(frm, "PRN-B", DialogResult.OK)
+                End Sub)
             Run(Sub(frm)
                     Assert.Equal("PRN-B", gstrPrinterNm)
                     Assert.Equal("PRN-B", frm.CntHP.mcntHP_NAME(11))
@@ -68,5 +72,20 @@ Public Class StartTests
         Finally
             IO.File.Delete(DefFile)
         End Try
+    End Sub
+
+    ''' <summary>Shift+F5, types the name into the open dialog and presses its OK or Cancel button.</summary>
+    Private Sub ChoosePrinter(ByVal frm As Frmプリント範囲.mFrmプリント範囲, ByVal strName As String, ByVal result As DialogResult)
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.OfType(Of FrmH2162MTE_設定)().ToList()
+                                     tmr.Stop()
+                                     f.Controls.OfType(Of ComboBox)().Single().Text = strName
+                                     f.Controls.OfType(Of Button)().Single(Function(b) b.DialogResult = result).PerformClick()
+                                 Next
+                             End Sub
+        tmr.Start()
+        frm.subFkey_Press(17)
+        tmr.Stop()
     End Sub
 End Class
