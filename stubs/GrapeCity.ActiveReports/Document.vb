@@ -6,7 +6,6 @@ Namespace Document
 
     Public Class SectionDocument
         Public ReadOnly Property Pages As New List(Of Bitmap)
-        Public ReadOnly Property Bookmarks As New List(Of KeyValuePair(Of String, Integer))
         Public ReadOnly Property Printer As New Printer
 
         ''' <summary>

@@ -136,9 +136,6 @@ Public Class SectionReport
             End If
             subDraw(sec, mY)
             mY += sec.Height
-            For Each strMark As String In sec.TakeBookmarks()
-                Document.Bookmarks.Add(New KeyValuePair(Of String, Integer)(strMark, mPageNo))
-            Next
         Next
     End Sub
 

@@ -30,21 +30,14 @@ Namespace SectionReportModel
         Public Property Visible As Boolean = True
         Public ReadOnly Property Controls As New List(Of ARControl)
         Public Event Format(ByVal sender As Object, ByVal e As EventArgs)
-        Private ReadOnly mBookmarks As New List(Of String)
 
         Friend Sub OnFormat()
             RaiseEvent Format(Me, EventArgs.Empty)
         End Sub
 
+        ''' <summary>The preview stand-in has no bookmark pane, so a bookmark is not kept.</summary>
         Public Sub AddBookmark(ByVal text As String)
-            mBookmarks.Add(text)
         End Sub
-
-        Friend Function TakeBookmarks() As List(Of String)
-            Dim lst As New List(Of String)(mBookmarks)
-            mBookmarks.Clear()
-            Return lst
-        End Function
     End Class
 
     Public Class PageHeader
