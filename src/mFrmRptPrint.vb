@@ -31,7 +31,9 @@ Public Class mFrmRptPrint
         End Select
     End Sub
 
+    ' DialogResult ends the modal loop, and ShowDialog then destroys the window. (Under Mono, Close here only hides it,
+    ' before a window manager has mapped it: the manager then shows it, and ShowDialog does not return.)
     Private Sub mFrmRptPrint_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
-        If gintPrintType <> 1 Then Close()
+        If gintPrintType <> 1 Then DialogResult = DialogResult.OK
     End Sub
 End Class

@@ -55,7 +55,8 @@ Public Class ReportTests
         Run(Sub(frm)
                 SetDaily(frm)
                 gstrPrinterNm = "PRN-T"
-                PressKey(frm, 6)
+                ' the report form closes itself once printed: none is left open after 5 s for the helper to close
+                Assert.Equal(-1, PressKey(frm, 6, 5000))
                 Assert.Equal("印刷が終了しました。", frm.CntFP.mcntFPstrMsg)
             End Sub)
         Assert.Equal(7, IO.Directory.GetFiles(strDir, "*.png").Length)

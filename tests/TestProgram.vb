@@ -6,7 +6,7 @@ Imports H2162MTE
 
 ''' <summary>
 ''' Runs the program from its own Main (the runner sits in this folder, so Application.StartupPath and
-''' the INI folder are here) and runs a test action on the print-range screen once it is shown.
+''' the INI folder are here) and runs a test action on the print-range screen once it is shown and idle.
 ''' </summary>
 Friend Module TestProgram
     Friend ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
@@ -56,19 +56,19 @@ Friend Module TestProgram
         ReDim gudt項目Data(15), gudtチェックボックス項目Data(2), gudtラジオボックス項目Data(2), gudtCommandData(5), gudt帳票ヘッダー項目Data(4)
     End Sub
 
-    ''' <summary>Starts the program through mFrmH2162MTE.Main and runs the action on the shown print-range screen.</summary>
+    ''' <summary>Starts the program through mFrmH2162MTE.Main and runs the action on the shown print-range screen, as its loop waits for keys.</summary>
     Friend Sub Run(ByVal action As Action(Of Frmプリント範囲.mFrmプリント範囲))
         Reset()
         Dim frm As Frmプリント範囲.mFrmプリント範囲 = gFrmプリント範囲
         Dim failure As Exception = Nothing
-        AddHandler frm.Shown, Sub()
-                                  Try
-                                      action(frm)
-                                  Catch ex As Exception
-                                      failure = ex
-                                  End Try
-                                  frm.Close()
-                              End Sub
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(Sub()
+                                                        Try
+                                                            action(frm)
+                                                        Catch ex As Exception
+                                                            failure = ex
+                                                        End Try
+                                                        frm.Close()
+                                                    End Sub)
         mFrmH2162MTE.Main()
         IO.File.WriteAllText(IniFile, mIniText)
         If failure IsNot Nothing Then Throw New Exception("in the running program: " & failure.ToString(), failure)
@@ -84,11 +84,17 @@ Friend Module TestProgram
         frm.chk1_3.Checked = True
     End Sub
 
-    ''' <summary>Presses a key; a report form that opens is closed once run, and its page count returned.</summary>
-    Friend Function PressKey(ByVal frm As Frmプリント範囲.mFrmプリント範囲, ByVal intKey As Integer) As Integer
+    ''' <summary>
+    ''' Presses a key; a report form still open intWait ms after it is shown is closed, as a user closes the
+    ''' preview, and its page count returned (-1 when no form had to be closed).
+    ''' </summary>
+    Friend Function PressKey(ByVal frm As Frmプリント範囲.mFrmプリント範囲, ByVal intKey As Integer, Optional ByVal intWait As Integer = 0) As Integer
         Dim intPages As Integer = -1
+        Dim intOpen As Integer = 0
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
+                                 If Application.OpenForms.OfType(Of mFrmRptPrint)().Any() Then intOpen += tmr.Interval
+                                 If intOpen < intWait Then Return
                                  For Each f As Form In Application.OpenForms.OfType(Of mFrmRptPrint)().ToList()
                                      Dim rpt As RptH2162MTE_Out = CType(GetType(mFrmRptPrint).GetField("mRpt", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), RptH2162MTE_Out)
                                      If rpt IsNot Nothing Then intPages = rpt.Document.Pages.Count
