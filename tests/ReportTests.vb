@@ -73,7 +73,7 @@ Public Class ReportTests
                 gobjCommDB.psbCSV_Write_Select(strFile.Replace(".pdf", ""))
                 Assert.Equal(0, gobjCommDB.mintCSV_Write_Status)
                 gintPrintType = 3
-                Call New mFrmRptPrint().ShowDialog()
+                Assert.Equal(-1, RunReport(Sub() Call New mFrmRptPrint().ShowDialog(), 5000))
                 Assert.Equal(strFile.Replace(".pdf", ".PDF"), gobjCommDB.mstrCSV_Write_File_Name)
             End Sub)
         Dim pdf = PdfSharp.Pdf.IO.PdfReader.Open(strFile.Replace(".pdf", ".PDF"), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)

@@ -84,11 +84,16 @@ Friend Module TestProgram
         frm.chk1_3.Checked = True
     End Sub
 
+    ''' <summary>Presses a key on the screen, as RunReport runs an action.</summary>
+    Friend Function PressKey(ByVal frm As Frmプリント範囲.mFrmプリント範囲, ByVal intKey As Integer, Optional ByVal intWait As Integer = 0) As Integer
+        Return RunReport(Sub() frm.subFkey_Press(intKey), intWait)
+    End Function
+
     ''' <summary>
-    ''' Presses a key; a report form still open intWait ms after it is shown is closed, as a user closes the
+    ''' Runs the action; a report form still open intWait ms after it is shown is closed, as a user closes the
     ''' preview, and its page count returned (-1 when no form had to be closed).
     ''' </summary>
-    Friend Function PressKey(ByVal frm As Frmプリント範囲.mFrmプリント範囲, ByVal intKey As Integer, Optional ByVal intWait As Integer = 0) As Integer
+    Friend Function RunReport(ByVal action As Action, ByVal intWait As Integer) As Integer
         Dim intPages As Integer = -1
         Dim intOpen As Integer = 0
         Dim tmr As New Timer With {.Interval = 200}
@@ -102,7 +107,7 @@ Friend Module TestProgram
                                  Next
                              End Sub
         tmr.Start()
-        frm.subFkey_Press(intKey)
+        action()
         tmr.Stop()
         Return intPages
     End Function
