@@ -422,10 +422,10 @@ Partial Public Class mFrmH2162MTE
 		' date on or before the end date count, and the start date is not used.
 		strSQL &= "             SELECT MAX(S_DATE) AS S_DATE " & vbCrLf
 		strSQL &= "             FROM KMF_POINT_HIST" & vbCrLf
-		strSQL &= "             WHERE KAISYA= 1 AND DELDATE=0 AND KUBN=2" & vbCrLf
+		strSQL &= "             WHERE KAISYA= " & gintIni会社.ToString() & " AND DELDATE=0 AND KUBN=2" & vbCrLf
 		strSQL &= "                    AND  S_DATE <= " & glngSearchToS_date & vbCrLf
 		strSQL &= "           ) B ON (A.S_DATE = B.S_DATE)" & vbCrLf
-		strSQL &= "           WHERE KAISYA= 1 AND DELDATE=0 AND KUBN=2" & vbCrLf
+		strSQL &= "           WHERE KAISYA= " & gintIni会社.ToString() & " AND DELDATE=0 AND KUBN=2" & vbCrLf
 
 
 		'SQLは実行に成功したら

@@ -30,6 +30,19 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub ValidPointsAreTheBalanceOfTheConfiguredCompany()
+        ' company 1's balance is newer; company 2's latest balance date is 2026/12/14
+        Sql("INSERT INTO URTZT (KAISYA,S_DATE,TENPO,REGNO,DENP,KUBN,DKUBN,DATA1,DATA2,DATA3) VALUES (2,20261215,1,1,1,1,0,1,1,500)",
+            "INSERT INTO KMF_POINT_HIST (KAISYA,S_DATE,KUBN,POINT_VALID) VALUES (1,20261215,2,111),(2,20261214,2,222),(2,20261214,2,3)")
+        Run(Sub(frm)
+                SetDaily(frm)
+                Invoke(MainForm(), "subプリント実行処理")
+                Assert.Equal(500D, CDec(Row(99999, 9999)("URI_TOTAL_URI_KIN")))
+                Assert.Equal(225D, CDec(Row(99999, 9999)("POINT_VALID")))
+            End Sub, 2)
+    End Sub
+
+    <Fact>
     Public Sub F5WithoutCheckBoxOrWithABadRangeShowsMessage17()
         Run(Sub(frm)
                 SetDaily(frm)

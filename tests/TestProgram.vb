@@ -39,9 +39,9 @@ Friend Module TestProgram
         End Using
     End Sub
 
-    ''' <summary>Puts the module back as a fresh process has it, and the settings file as shipped.</summary>
-    Friend Sub Reset()
-        IO.File.WriteAllText(IniFile, mIniText)
+    ''' <summary>Puts the module back as a fresh process has it, and the settings file as shipped (with another company when given).</summary>
+    Friend Sub Reset(Optional ByVal intKaisya As Integer = 1)
+        IO.File.WriteAllText(IniFile, mIniText.Replace("<Xml会社>1</Xml会社>", "<Xml会社>" & intKaisya & "</Xml会社>"))
         mcnnMate = New OracleConnection
         gobjCommDB = New clsCommDB.mclsCommDB
         gobjTenpo = New clsTenpo.mclsTenpo
@@ -57,8 +57,8 @@ Friend Module TestProgram
     End Sub
 
     ''' <summary>Starts the program through mFrmH2162MTE.Main and runs the action on the shown print-range screen, as its loop waits for keys.</summary>
-    Friend Sub Run(ByVal action As Action(Of Frmプリント範囲.mFrmプリント範囲))
-        Reset()
+    Friend Sub Run(ByVal action As Action(Of Frmプリント範囲.mFrmプリント範囲), Optional ByVal intKaisya As Integer = 1)
+        Reset(intKaisya)
         Dim frm As Frmプリント範囲.mFrmプリント範囲 = gFrmプリント範囲
         Dim failure As Exception = Nothing
         AddHandler frm.Shown, Sub() frm.BeginInvoke(Sub()
