@@ -11,7 +11,7 @@ Partial Public Class RptH2162MTE_Out
     ''' data field, resets the counters and fills the header values. Visibility and labels must be
     ''' settled here, before any section is formatted.
     ''' </summary>
-    Private Sub RptH2162MTB_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
+    Private Sub RptH2162MTE_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
 
         ' Summary mode (gintIniTotalPage = 1). The total-page box sums over the whole report, and
         ' the per-page number and its label are hidden, so only the overall count prints.
@@ -90,38 +90,38 @@ Partial Public Class RptH2162MTE_Out
             If gintPrint_Point_Lose <> 0 And gintPrint_Point_Valid <> 0 Then
                 '両方
                 If Trim(.mstrHeaderNm13) = Nothing Then
-                    lblPopint_Ht1.Text = "失効ポイント"
+                    lblPoint_Ht1.Text = "失効ポイント"
                 Else
-                    lblPopint_Ht1.Text = .mstrHeaderNm13
+                    lblPoint_Ht1.Text = .mstrHeaderNm13
                 End If
 
                 If Trim(.mstrHeaderNm14) = Nothing Then
-                    lblPopint_Ht2.Text = "有効ポイント"
+                    lblPoint_Ht2.Text = "有効ポイント"
                 Else
-                    lblPopint_Ht2.Text = .mstrHeaderNm14
+                    lblPoint_Ht2.Text = .mstrHeaderNm14
                 End If
             ElseIf gintPrint_Point_Lose <> 0 And gintPrint_Point_Valid = 0 Then
                 '失効のみ　
                 If Trim(.mstrHeaderNm13) = Nothing Then
-                    lblPopint_Ht1.Text = "失効ポイント"
+                    lblPoint_Ht1.Text = "失効ポイント"
                 Else
-                    lblPopint_Ht1.Text = .mstrHeaderNm13
+                    lblPoint_Ht1.Text = .mstrHeaderNm13
                 End If
 
             ElseIf gintPrint_Point_Lose = 0 And gintPrint_Point_Valid <> 0 Then
                 '有効のみ
                 If Trim(.mstrHeaderNm14) = Nothing Then
                     ' When only valid points print, the label goes into the first slot (Ht1), not
-                    ' Ht2, so the single printed heading sits in the first position. lblPopint_Ht2
+                    ' Ht2, so the single printed heading sits in the first position. lblPoint_Ht2
                     ' is not touched in this branch and keeps its designed text.
-                    lblPopint_Ht1.Text = "有効ポイント"
+                    lblPoint_Ht1.Text = "有効ポイント"
                 Else
-                    lblPopint_Ht1.Text = .mstrHeaderNm14
+                    lblPoint_Ht1.Text = .mstrHeaderNm14
                 End If
             Else
                 '両方OFFの場合
-                lblPopint_Ht1.Text = ""
-                lblPopint_Ht2.Text = ""
+                lblPoint_Ht1.Text = ""
+                lblPoint_Ht2.Text = ""
             End If
 
         End With
@@ -545,7 +545,7 @@ Partial Public Class RptH2162MTE_Out
         Me.Fields("DATE").Value = Format(Now, "印字日時 : yyyy年MM月dd日 HH:mm:ss")
 
         'フッター
-        gcntFP.mcntFPintPbar(0) = Me.mintDitailMax
+        gcntFP.mcntFPintPbar(0) = Me.mintDetailMax
 
     End Sub
 

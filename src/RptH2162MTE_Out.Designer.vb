@@ -24,7 +24,7 @@ Partial Public Class RptH2162MTE_Out
     '''<summary>
     '''出力行(ディテール)
     '''</summary>
-    Private mintDitailMax As Integer
+    Private mintDetailMax As Integer
 
     '''<summary>
     '''ヘッダー情報出力行

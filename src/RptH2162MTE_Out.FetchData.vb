@@ -6,10 +6,10 @@ Partial Public Class RptH2162MTE_Out
     ''' <summary>
     ''' Runs once per detail record. mintI is the next row of gdtbMain to print. Each pass either
     ''' ends the report or fills every field from that one row and then advances mintI by one. mintI
-    ''' and mintDitailMax must be set before the report starts, and mintDitailMax must not exceed
+    ''' and mintDetailMax must be set before the report starts, and mintDetailMax must not exceed
     ''' gdtbMain.Rows.Count.
     ''' </summary>
-    Private Sub RptH2162MTB_Out2_FetchData(ByVal sender As System.Object, ByVal eArgs As GrapeCity.ActiveReports.SectionReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub RptH2162MTE_Out_FetchData(ByVal sender As System.Object, ByVal eArgs As GrapeCity.ActiveReports.SectionReport.FetchEventArgs) Handles Me.FetchData
         '明細部データセット
 
         Dim nsec As Integer
@@ -21,9 +21,9 @@ Partial Public Class RptH2162MTE_Out
         'データセット()
         Dim intRow As Integer = 0
         'ループ
-        If mintI > mintDitailMax - 1 Then
+        If mintI > mintDetailMax - 1 Then
             ' The end check comes before gdtbMain.Rows(mintI) is read. Moving it after that read
-            ' would index one row past the last valid one. With mintDitailMax = 3, rows 0, 1 and 2
+            ' would index one row past the last valid one. With mintDetailMax = 3, rows 0, 1 and 2
             ' print and the fourth call sets EOF.
             eArgs.EOF = True
             Exit Sub
@@ -136,15 +136,15 @@ Partial Public Class RptH2162MTE_Out
             Me.Fields("H_REGNO_NM").Value = ""
             'Point表示 
             If gintPrint_Point_Lose <> 0 And gintPrint_Point_Valid <> 0 Then
-                lblPopint_Ht1.Visible = True
-                lblPopint_Ht2.Visible = True
-                txtPopint_Ht1.Visible = True
-                txtPopint_Ht2.Visible = True
+                lblPoint_Ht1.Visible = True
+                lblPoint_Ht2.Visible = True
+                txtPoint_Ht1.Visible = True
+                txtPoint_Ht2.Visible = True
             ElseIf gintPrint_Point_Lose <> 0 And gintPrint_Point_Valid = 0 Or gintPrint_Point_Lose = 0 And gintPrint_Point_Valid <> 0 Then
-                lblPopint_Ht1.Visible = True
-                lblPopint_Ht2.Visible = False
-                txtPopint_Ht1.Visible = True
-                txtPopint_Ht2.Visible = False
+                lblPoint_Ht1.Visible = True
+                lblPoint_Ht2.Visible = False
+                txtPoint_Ht1.Visible = True
+                txtPoint_Ht2.Visible = False
             End If
         Else
             'Script 011
@@ -215,10 +215,10 @@ Partial Public Class RptH2162MTE_Out
             ' the next. The point headings are therefore switched off explicitly on every store or
             ' register row. Without this, they would stay visible after a total row had been
             ' printed.
-            lblPopint_Ht1.Visible = False
-            lblPopint_Ht2.Visible = False
-            txtPopint_Ht1.Visible = False
-            txtPopint_Ht2.Visible = False
+            lblPoint_Ht1.Visible = False
+            lblPoint_Ht2.Visible = False
+            txtPoint_Ht1.Visible = False
+            txtPoint_Ht2.Visible = False
         End If
 
         'Point表示
@@ -896,6 +896,6 @@ Partial Public Class RptH2162MTE_Out
         ' EOF False makes the report print the fields just set and call this handler again for the
         ' next row.
         eArgs.EOF = False
-    End Sub 'RptH2162MTB_Out2_FetchData
+    End Sub 'RptH2162MTE_Out_FetchData
 
 End Class

@@ -40,38 +40,38 @@ Partial Public Class RptH2162MTE_Out
         Next
 
         '---- ページヘッダー
-        subPut(PageHeader, "txtHead:TITLE", 3.0F, 0, 5.1F, 0.3F, TextAlignment.Center)
+        fncPut(PageHeader, "txtHead:TITLE", 3.0F, 0, 5.1F, 0.3F, TextAlignment.Center)
         txtHead.Font = New Font(txtHead.Font.FontFamily, 14, FontStyle.Bold)
-        subPut(PageHeader, "lblDATE:DATE", 8.1F, 0, 3.0F, ROW_H, TextAlignment.Right)
-        subPut(PageHeader, "txtPGMID:PGMID", 8.1F, 0.16F, 0.9F, ROW_H, TextAlignment.Right)
-        subPut(PageHeader, "txtVer:VER", 9.0F, 0.16F, 0.9F, ROW_H, TextAlignment.Right)
-        subPut(PageHeader, "Label4", 9.9F, 0.16F, 0.4F, ROW_H, TextAlignment.Right, "SEQ")
-        subPut(PageHeader, "txtSEQ:SEQ", 10.3F, 0.16F, 0.8F, ROW_H, TextAlignment.Right)
-        subPut(PageHeader, "txtPage", 9.3F, 0.32F, 0.4F, ROW_H, TextAlignment.Right)
-        subPut(PageHeader, "Label5", 9.7F, 0.32F, 0.3F, ROW_H, TextAlignment.Left, "頁")
-        subPut(PageHeader, "Label6", 10.1F, 0.32F, 0.6F, ROW_H, TextAlignment.Right, "通し頁")
-        subPut(PageHeader, "txtTotalPage", 10.7F, 0.32F, 0.4F, ROW_H, TextAlignment.Right)
+        fncPut(PageHeader, "lblDATE:DATE", 8.1F, 0, 3.0F, ROW_H, TextAlignment.Right)
+        fncPut(PageHeader, "txtPGMID:PGMID", 8.1F, 0.16F, 0.9F, ROW_H, TextAlignment.Right)
+        fncPut(PageHeader, "txtVer:VER", 9.0F, 0.16F, 0.9F, ROW_H, TextAlignment.Right)
+        fncPut(PageHeader, "Label4", 9.9F, 0.16F, 0.4F, ROW_H, TextAlignment.Right, "SEQ")
+        fncPut(PageHeader, "txtSEQ:SEQ", 10.3F, 0.16F, 0.8F, ROW_H, TextAlignment.Right)
+        fncPut(PageHeader, "txtPage", 9.3F, 0.32F, 0.4F, ROW_H, TextAlignment.Right)
+        fncPut(PageHeader, "Label5", 9.7F, 0.32F, 0.3F, ROW_H, TextAlignment.Left, "頁")
+        fncPut(PageHeader, "Label6", 10.1F, 0.32F, 0.6F, ROW_H, TextAlignment.Right, "通し頁")
+        fncPut(PageHeader, "txtTotalPage", 10.7F, 0.32F, 0.4F, ROW_H, TextAlignment.Right)
         txtPage.SummaryType = SummaryType.PageCount
         txtPage.SummaryRunning = SummaryRunning.Group
         txtTotalPage.SummaryType = SummaryType.PageCount
         txtTotalPage.SummaryRunning = SummaryRunning.All
         For i As Integer = 1 To 3
             Dim y As Single = 0.32F + (i - 1) * ROW_H
-            subPut(PageHeader, "-lbl" & i, 0, y, 0.8F, ROW_H)
-            subPut(PageHeader, "-lbl" & i & "From", 0.8F, y, 0.8F, ROW_H, TextAlignment.Right)
-            subPut(PageHeader, "-lbl" & i & "Kara", 1.6F, y, 0.2F, ROW_H, TextAlignment.Center, "～")
-            subPut(PageHeader, "-lbl" & i & "To", 1.8F, y, 0.8F, ROW_H, TextAlignment.Right)
+            fncPut(PageHeader, "-lbl" & i, 0, y, 0.8F, ROW_H)
+            fncPut(PageHeader, "-lbl" & i & "From", 0.8F, y, 0.8F, ROW_H, TextAlignment.Right)
+            fncPut(PageHeader, "-lbl" & i & "Kara", 1.6F, y, 0.2F, ROW_H, TextAlignment.Center, "～")
+            fncPut(PageHeader, "-lbl" & i & "To", 1.8F, y, 0.8F, ROW_H, TextAlignment.Right)
         Next
-        subPut(PageHeader, "-lbl12", 0, 0.8F, 3.0F, ROW_H)
-        subPut(PageHeader, "Label19", 3.0F, 0.56F, 0.4F, 0.2F, TextAlignment.Left, "店舗")
-        subPut(PageHeader, "lblH_TENPO_CD:H_TENPO_CD", 3.4F, 0.56F, 0.5F, 0.2F, TextAlignment.Right)
-        subPut(PageHeader, "lblH_TENPO_NM:H_TENPO_NM", 4.0F, 0.56F, 1.9F, 0.2F)
-        subPut(PageHeader, "Label", 6.0F, 0.56F, 0.4F, 0.2F, TextAlignment.Left, "レジ")
-        subPut(PageHeader, "lblH_REGNO_CD:H_REGNO_CD", 6.4F, 0.56F, 0.4F, 0.2F, TextAlignment.Right)
-        subPut(PageHeader, "lblH_REGNO_NM:H_REGNO_NM", 6.9F, 0.56F, 1.6F, 0.2F)
-        subPut(PageHeader, "-lblTENKI", 8.6F, 0.56F, 1.6F, 0.2F)
+        fncPut(PageHeader, "-lbl12", 0, 0.8F, 3.0F, ROW_H)
+        fncPut(PageHeader, "Label19", 3.0F, 0.56F, 0.4F, 0.2F, TextAlignment.Left, "店舗")
+        fncPut(PageHeader, "lblH_TENPO_CD:H_TENPO_CD", 3.4F, 0.56F, 0.5F, 0.2F, TextAlignment.Right)
+        fncPut(PageHeader, "lblH_TENPO_NM:H_TENPO_NM", 4.0F, 0.56F, 1.9F, 0.2F)
+        fncPut(PageHeader, "Label", 6.0F, 0.56F, 0.4F, 0.2F, TextAlignment.Left, "レジ")
+        fncPut(PageHeader, "lblH_REGNO_CD:H_REGNO_CD", 6.4F, 0.56F, 0.4F, 0.2F, TextAlignment.Right)
+        fncPut(PageHeader, "lblH_REGNO_NM:H_REGNO_NM", 6.9F, 0.56F, 1.6F, 0.2F)
+        fncPut(PageHeader, "-lblTENKI", 8.6F, 0.56F, 1.6F, 0.2F)
         subLine(PageHeader, "LineHead", 0, 0.92F, 11.05F)
-        subPut(GroupHeader1, "-txtTENPO_KEY:HEAD_KEY", 0, 0, 1, 0)
+        fncPut(GroupHeader1, "-txtTENPO_KEY:HEAD_KEY", 0, 0, 1, 0)
 
         '---- 明細
         Dim w3 As Single() = {0.9F, 0.45F, 0.75F}
@@ -108,8 +108,8 @@ Partial Public Class RptH2162MTE_Out
         lst.AddRange({"=Line3", "lblその他在高合計|TENA_SUM_KAI|TENA_SUM_KIN", "lbl調整金額タイトル||lbl調整金額:TENA_CYOSEI_KIN", "",
                       "lblH40", "|lblH40_1|lblH40_2", "-lblH40_10|-txtPNT_KURI:PNT_KURI|-txtPNK_KURI:PNK_KURI",
                       "lblH40_11|PNT_ADD|PNK_ADD", "lblH40_12|PNT_ADJUSTMENT|", "lblH40_13|PNT_RETURN|", "lblH40_14||PNK_USE",
-                      "-lblH40_15|-txtPNT_ZAN:PNT_ZAN|-txtPNK_ZAN:PNK_ZAN", "-lblPopint_Ht1||-txtPopint_Ht1:POINT_HT1",
-                      "-lblPopint_Ht2||-txtPopint_Ht2:POINT_HT2"})
+                      "-lblH40_15|-txtPNT_ZAN:PNT_ZAN|-txtPNK_ZAN:PNK_ZAN", "-lblPoint_Ht1||-txtPoint_Ht1:POINT_HT1",
+                      "-lblPoint_Ht2||-txtPoint_Ht2:POINT_HT2"})
         subRows(2, w3, lst.ToArray())
         lst = New List(Of String) From {"lblH20", "lblH21|lblH22|lblH23"}
         For i As Integer = 1 To 10
@@ -159,7 +159,7 @@ Partial Public Class RptH2162MTE_Out
             For i As Integer = 0 To strCells.Length - 1
                 Dim sngWidth As Single = If(strCells.Length = 1, 2.1F, sngW(i))
                 If strCells(i) <> "" Then
-                    Dim ctl As ARControl = subPut(Detail, strCells(i), x, y, sngWidth, ROW_H,
+                    Dim ctl As ARControl = fncPut(Detail, strCells(i), x, y, sngWidth, ROW_H,
                                                   If(i = 0, TextAlignment.Left, TextAlignment.Right))
                     If strCells.Length = 1 Then ctl.Alignment = TextAlignment.Center
                     If strCells.Length = 1 Then ctl.Font = New Font(ctl.Font, FontStyle.Bold)
@@ -171,7 +171,7 @@ Partial Public Class RptH2162MTE_Out
     End Sub
 
     ''' <summary>部品を置く。"部品名:項目" か 項目名だけ（空いた TextBox を使う）。先頭 "-" は隠す。</summary>
-    Private Function subPut(ByVal sec As Section, ByVal strCell As String, ByVal x As Single, ByVal y As Single,
+    Private Function fncPut(ByVal sec As Section, ByVal strCell As String, ByVal x As Single, ByVal y As Single,
                             ByVal w As Single, ByVal h As Single, Optional ByVal align As TextAlignment = TextAlignment.Left,
                             Optional ByVal strText As String = Nothing) As ARControl
         Dim blnHide As Boolean = strCell.StartsWith("-")

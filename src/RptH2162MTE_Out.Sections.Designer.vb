@@ -53,10 +53,10 @@ Partial Public Class RptH2162MTE_Out
     Private WithEvents TextBox249 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox250 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents TextBox251 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private WithEvents lblPopint_Ht2 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Private WithEvents lblPopint_Ht1 As GrapeCity.ActiveReports.SectionReportModel.Label
-    Private WithEvents txtPopint_Ht1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
-    Private WithEvents txtPopint_Ht2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents lblPoint_Ht2 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents lblPoint_Ht1 As GrapeCity.ActiveReports.SectionReportModel.Label
+    Private WithEvents txtPoint_Ht1 As GrapeCity.ActiveReports.SectionReportModel.TextBox
+    Private WithEvents txtPoint_Ht2 As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtNYK_11_KIN As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtNYK_11_KAI As GrapeCity.ActiveReports.SectionReportModel.TextBox
     Private WithEvents txtNYK_11_NM As GrapeCity.ActiveReports.SectionReportModel.TextBox
@@ -80,7 +80,7 @@ Partial Public Class RptH2162MTE_Out
         MyBase.New()
         Me.mintI = 0
         Me.i = 1
-        Me.mintDitailMax = gdtbMain.Rows.Count
+        Me.mintDetailMax = gdtbMain.Rows.Count
         Me.PageHeader = Nothing
         Me.GroupHeader1 = Nothing
         Me.Detail = Nothing

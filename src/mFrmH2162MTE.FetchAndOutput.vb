@@ -591,7 +591,7 @@ Partial Public Class mFrmH2162MTE
 								End If
 							End With
 							gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
-							rtn = subPDFFile_Out()
+							rtn = fncPDFFile_Out()
 							' The report form opens for PDF only when the file step returned
 							' status 0.
 							If rtn = 0 Then
@@ -661,7 +661,7 @@ Partial Public Class mFrmH2162MTE
 	'機能     : PDFファイル作成
 	'備考     : 
 	'=====================================================================================
-	Private Function subPDFFile_Out() As Integer
+	Private Function fncPDFFile_Out() As Integer
 		Dim strPass1 As String
 		Dim intRtn As Integer
 

@@ -73,7 +73,7 @@ Partial Public Class mFrmH2162MTE
     Private Sub InitializeComponent()
         Me.SuspendLayout()
         '
-        'mFrmH2162MTB
+        'mFrmH2162MTE
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -99,7 +99,7 @@ Partial Public Class mFrmH2162MTE
     '機能 : Main_form
     '機能説明 : 起動時処理
     '********************************************************************************
-    Private Sub mFrmH2162MTB_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub mFrmH2162MTE_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         gstrVER = "Ver " + Me.ProductVersion
         '************************
         ' アプリケーションパス確認
@@ -373,7 +373,7 @@ Partial Public Class mFrmH2162MTE
     '機能 : 
     '機能説明 : 終了処理
     '********************************************************************************
-    Private Sub mFrmH2162MTB_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub mFrmH2162MTE_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
 
 
         '終了処理
@@ -405,7 +405,7 @@ Partial Public Class mFrmH2162MTE
     '機能 : KeyPressイベント
     '機能説明 : Enterキーで[Tab]キー（ｼﾌﾄTab)と同じ操作を実行（画面割り振りで仮実行チェックボックス時の使用予定）
     '********************************************************************************
-    Private Sub mFrmH2162MTB_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub mFrmH2162MTE_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles Me.KeyPress
         ' KeyPreview is set in the designer, so the form sees Enter before the focused control
         ' does. Marking it handled drops the Enter and a Tab is sent in its place.
         If e.KeyChar = ChrW(Keys.Return) Then
@@ -418,7 +418,7 @@ Partial Public Class mFrmH2162MTE
     '機能 : Shownイベント
     '機能説明 : プリント範囲画面の設定と表示
     '********************************************************************************
-    Private Sub FrmH2162MTB_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+    Private Sub mFrmH2162MTE_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         Dim intCnt As Integer
 
         With gFrmプリント範囲
