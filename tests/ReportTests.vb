@@ -1,7 +1,7 @@
 Imports Xunit
 Imports H2162MTE
 
-''' <summary>J2 F5 表示, J3 F6 即印字, J4 F7 ＰＤＦ, J5 F8 ＣＳＶ — from the screen's inputs to the output.</summary>
+''' <summary>F5 表示, F6 即印字, F7 ＰＤＦ, F8 ＣＳＶ — from the screen's inputs to the output.</summary>
 Public Class ReportTests
     Public Sub New()
         SeedData()

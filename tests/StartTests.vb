@@ -1,7 +1,7 @@
 Imports Xunit
 Imports H2162MTE
 
-''' <summary>J1 start, J6 設定, J7 担当者, J8 中止, J9 終了 — run from the program's own Main.</summary>
+''' <summary>Start, Shift+F5 設定, Shift+F1 担当者, F3 中止, F1 終了 — run from the program's own Main.</summary>
 Public Class StartTests
     <Fact>
     Public Sub StartWritesTheDefinitionAndReadsItBack()
