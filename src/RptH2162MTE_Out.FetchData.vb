@@ -12,14 +12,6 @@ Partial Public Class RptH2162MTE_Out
     Private Sub RptH2162MTE_Out_FetchData(ByVal sender As System.Object, ByVal eArgs As GrapeCity.ActiveReports.SectionReport.FetchEventArgs) Handles Me.FetchData
         '明細部データセット
 
-        Dim nsec As Integer
-        Dim maxsec As Integer
-        nsec = 0
-
-        maxsec = gdtbMain.Columns.Count
-
-        'データセット()
-        Dim intRow As Integer = 0
         'ループ
         If mintI > mintDetailMax - 1 Then
             ' The end check comes before gdtbMain.Rows(mintI) is read. Moving it after that read
@@ -153,12 +145,8 @@ Partial Public Class RptH2162MTE_Out
             ' that fetch returns False, H_TENPO_NM is not assigned in this pass.
             If gFrmプリント範囲.fncTenpo_Nm_Get(mRow_Main.Item("TENPO")) = "" Then
 
-                Dim objCommDB As clsCommDB.mclsCommDB
-
-                objCommDB = gobjCommDB
-
-                If objCommDB.FncGET_MSG(87, 87) = True Then
-                    Me.Fields("H_TENPO_NM").Value = objCommDB.mstrMsg_1
+                If gobjCommDB.FncGET_MSG(87, 87) = True Then
+                    Me.Fields("H_TENPO_NM").Value = gobjCommDB.mstrMsg_1
                 End If
 
             Else
@@ -198,14 +186,10 @@ Partial Public Class RptH2162MTE_Out
                         Me.Fields("H_REGNO_NM").Value = .mstrNM
                     Else
 
-                        Dim objCommDB As clsCommDB.mclsCommDB
-
-                        objCommDB = gobjCommDB
-
                         ' Same fallback as for the store name. If no message is returned,
                         ' H_REGNO_NM is not assigned in this pass.
-                        If objCommDB.FncGET_MSG(87, 87) = True Then
-                            Me.Fields("H_REGNO_NM").Value = objCommDB.mstrMsg_1
+                        If gobjCommDB.FncGET_MSG(87, 87) = True Then
+                            Me.Fields("H_REGNO_NM").Value = gobjCommDB.mstrMsg_1
                         End If
 
                     End If

@@ -10,11 +10,8 @@ Partial Public Class RptH2162MTE_Out
         Detail.AddBookmark("(店舗：" & lblH_TENPO_CD.Text & ")" & lblH_TENPO_NM.Text _
                                 & "\(レジ：" & lblH_REGNO_CD.Text & ")" & lblH_REGNO_NM.Text)
 
-        Dim backColor As System.Drawing.Color
-
-        ' A Color that is declared but never assigned is Color.Empty, so the detail band gets no
-        ' fill color of its own.
-        Detail.BackColor = backColor
+        ' The detail band gets no fill color of its own.
+        Detail.BackColor = System.Drawing.Color.Empty
 
     End Sub
 

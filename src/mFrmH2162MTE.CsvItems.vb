@@ -97,8 +97,7 @@ Partial Public Class mFrmH2162MTE
 
                     ' When the register lookup returns False, the text of message 87 is used as
                     ' the name, the same fallback used for a missing store name.
-                    Dim blnGetData As Boolean = gobjRegmf.fncレジ集配信_get()
-                    If blnGetData = True Then
+                    If gobjRegmf.fncレジ集配信_get() = True Then
                         strOutput = strOutput & .mstrNM & ","
                     Else
                         With gobjCommDB
@@ -706,7 +705,7 @@ Partial Public Class mFrmH2162MTE
             If gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, strOutput) = True Then
             Else
                 With gobjCommDB
-                    If .FncGET_MSG(20, 20) = True Then
+                    If .FncGET_MSG(MsgKbn.Msg20, MsgKbn.Msg20) = True Then
                         MsgBox(.mstrMsg_1)
                     End If
                 End With

@@ -284,7 +284,7 @@ Partial Public Class mFrmH2162MTE
             With gobjCommDB
                 ' The message box appears only if message 20/20 can be loaded. If it cannot, the
                 ' failure is silent, but False is still returned.
-                If .FncGET_MSG(20, 20) Then
+                If .FncGET_MSG(MsgKbn.Msg20, MsgKbn.Msg20) Then
                     MsgBox(.mstrMsg_1)
                 End If
             End With

@@ -600,9 +600,7 @@ Partial Public Class mFrmH2162MTE
 			                    frmPrint = Nothing
 							End If
 		                Else
-							With gobjCommDB
-								gFrmプリント範囲.CntFP.mcntFPstrMsg = ""
-							End With
+							.CntFP.mcntFPstrMsg = ""
 							.CntFP.cntsubFP_Disp(5)
 						End If
 					End If
@@ -621,7 +619,6 @@ Partial Public Class mFrmH2162MTE
 					End If
 			End Select
 		End With
-		e = 0
 	End Sub
 
 	Private Function fnc実行条件チェック() As Boolean
@@ -662,7 +659,6 @@ Partial Public Class mFrmH2162MTE
 	'備考     : 
 	'=====================================================================================
 	Private Function fncPDFFile_Out() As Integer
-		Dim strPass1 As String
 		Dim intRtn As Integer
 
 		'PDFファイル出力
@@ -675,7 +671,6 @@ Partial Public Class mFrmH2162MTE
 		gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"
 		Call gobjCommDB.pfcCSV_Write_Main()
 
-		strPass1 = gobjCommDB.mstrCSV_Write_File_Name
 		intRtn = gobjCommDB.mintCSV_Write_Status
 
 		' Status 0 shows message 29, 1 shows 21, 2 shows 23 and anything else 20. The caller acts
@@ -690,7 +685,7 @@ Partial Public Class mFrmH2162MTE
 				gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
 			Case 1
 				With gobjCommDB
-					If .FncGET_MSG(21, 21) Then
+					If .FncGET_MSG(MsgKbn.Msg21, MsgKbn.Msg21) Then
 						gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
 					End If
 					gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
@@ -704,7 +699,7 @@ Partial Public Class mFrmH2162MTE
 				End With
 			Case Else
 				With gobjCommDB
-					If .FncGET_MSG(20, 20) Then
+					If .FncGET_MSG(MsgKbn.Msg20, MsgKbn.Msg20) Then
 						gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
 					End If
 					gFrmプリント範囲.CntFP.cntsubFP_Disp(5)

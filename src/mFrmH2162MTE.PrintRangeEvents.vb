@@ -269,7 +269,7 @@ Partial Public Class mFrmH2162MTE
 
         '処理開始メッセージを表示する
         With gobjCommDB
-            If .FncGET_MSG(CInt(MsgKbn.Msg26), CInt(MsgKbn.Msg26)) = True Then
+            If .FncGET_MSG(MsgKbn.Msg26, MsgKbn.Msg26) = True Then
                 gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
             End If
         End With
@@ -313,7 +313,7 @@ Partial Public Class mFrmH2162MTE
                     If fncCSV_Write_Item() Then
                         '処理終了メッセージを表示する
                         With gobjCommDB
-                            If .FncGET_MSG(CInt(MsgKbn.Msg27), CInt(MsgKbn.Msg27)) = True Then
+                            If .FncGET_MSG(MsgKbn.Msg27, MsgKbn.Msg27) = True Then
                                 gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                             End If
                         End With
@@ -326,7 +326,7 @@ Partial Public Class mFrmH2162MTE
                 End If
             Case 1
                 With gobjCommDB
-                    If .FncGET_MSG(CInt(MsgKbn.Msg21), CInt(MsgKbn.Msg21)) = True Then
+                    If .FncGET_MSG(MsgKbn.Msg21, MsgKbn.Msg21) = True Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -334,7 +334,7 @@ Partial Public Class mFrmH2162MTE
             Case 2
                 '異常終了メッセージを表示する
                 With gobjCommDB
-                    If .FncGET_MSG(CInt(MsgKbn.Msg22), CInt(MsgKbn.Msg22)) = True Then
+                    If .FncGET_MSG(MsgKbn.Msg22, MsgKbn.Msg22) = True Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -342,7 +342,7 @@ Partial Public Class mFrmH2162MTE
             Case Else
                 '異常終了メッセージを表示する
                 With gobjCommDB
-                    If .FncGET_MSG(CInt(MsgKbn.Msg20), CInt(MsgKbn.Msg20)) = True Then
+                    If .FncGET_MSG(MsgKbn.Msg20, MsgKbn.Msg20) = True Then
                         gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -388,7 +388,7 @@ Partial Public Class mFrmH2162MTE
 
         Else
             With gobjCommDB
-                If .FncGET_MSG(CInt(MsgKbn.Msg20), CInt(MsgKbn.Msg20)) = True Then
+                If .FncGET_MSG(MsgKbn.Msg20, MsgKbn.Msg20) = True Then
                     MsgBox(.mstrMsg_1)
                 End If
             End With

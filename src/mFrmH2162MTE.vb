@@ -143,7 +143,6 @@ Partial Public Class mFrmH2162MTE
         gobjRegmf.mcnnMate = gobjCommDB.mcnnMate
         gobjSystm.mcnnMate = gobjCommDB.mcnnMate
         gFrmプリント範囲.mcnnMate = gobjCommDB.mcnnMate
-        gobjSystm.mcnnMate = gobjCommDB.mcnnMate
 
         gobjTenpo.mobjcommDB = gobjCommDB
         gobjRegmf.mobjcommDB = gobjCommDB
@@ -151,7 +150,6 @@ Partial Public Class mFrmH2162MTE
         gobjSname.mobjcommDB = gobjCommDB
         gobjEigyo.mobjcommDB = gobjCommDB
         gFrmプリント範囲.gobjCommDB = gobjCommDB
-        gobjSystm.mobjcommDB = gobjCommDB
 
         ' The start date and time come from the database clock, not from the terminal clock.
         gobjCommDB.pfcGetSysdate()
@@ -379,10 +377,10 @@ Partial Public Class mFrmH2162MTE
         '終了処理
         ''****************************************************************************************
 
-        gobjCommDB.Xml初期設定.Xml担当者 = CStr(Format(glngIni担当者, "00000"))     'add     2010.04.14
+        gobjCommDB.Xml初期設定.Xml担当者 = Format(glngIni担当者, "00000")     'add     2010.04.14
         ' Format pads the staff number to five digits, so 42 is written as "00042"; the level is
         ' written as a single digit.
-        gobjCommDB.Xml初期設定.Xml担当Level = CStr(Format(gintIni担当Level, "0"))   'add     2010.04.14
+        gobjCommDB.Xml初期設定.Xml担当Level = Format(gintIni担当Level, "0")   'add     2010.04.14
         gobjCommDB.Xml初期設定.XmlCSV_WRITE_PATHLast = gstrIniCSV_WRITE_PATHLast
         gobjCommDB.psb共通終了()
         ' The connection is closed only when this form opened it.
@@ -438,15 +436,11 @@ Partial Public Class mFrmH2162MTE
 
             '画面定義の受け渡し
             .mstr画面定義_File = mstr画面定義_File
-            .gudtCommandData = New Frmプリント範囲.mFrmプリント範囲.Command項目(gudtCommandData.Length) {}
-            ' Arrays are reference types, so after this assignment the print-range form and this
-            ' module hold the same array and see each other's changes.
+            ' Arrays are reference types, so after these assignments the print-range form and this
+            ' module hold the same arrays and see each other's changes.
             .gudtCommandData = gudtCommandData
-            .gudtチェックボックス項目Data = New Frmプリント範囲.mFrmプリント範囲.チェックボックス項目(gudtチェックボックス項目Data.Length) {}
             .gudtチェックボックス項目Data = gudtチェックボックス項目Data
-            .gudtラジオボックス項目Data = New Frmプリント範囲.mFrmプリント範囲.チェックボックス項目(gudtラジオボックス項目Data.Length) {}
             .gudtラジオボックス項目Data = gudtラジオボックス項目Data
-            .gudt項目Data = New Frmプリント範囲.mFrmプリント範囲.項目(gudt項目Data.Length) {}
             .gudt項目Data = gudt項目Data
 
             '************************
